@@ -164,7 +164,7 @@ Partial Class FormWPST
 		Me.LblSearchText.Location = New System.Drawing.Point(5, 40)
 		Me.LblSearchText.Name = "LblSearchText"
 		Me.LblSearchText.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.LblSearchText.Size = New System.Drawing.Size(86, 11)
+		Me.LblSearchText.Size = New System.Drawing.Size(86, 16)
 		Me.LblSearchText.TabIndex = 5
 		Me.LblSearchText.Text = "Search Term"
 		'

@@ -221,7 +221,8 @@ Friend Class FormWPST
 											And Not Mid(CurrentSearchedLine, KounterChar + 2 + i, 1) = ";" Then
 											Exit For
 										ElseIf i <> 1 And Mid(CurrentSearchedLine, KounterChar + 2 + i, 1) = ";" Then
-											Equals = 2 + i
+											Equals = 3 + i
+											LastFormatOriginalLine = True
 										End If
 									Next
 								End If
@@ -500,7 +501,7 @@ ExitSection:
 		Dim Number As Object 'Number of times found
 		Dim Parts() As String
 		If Command() = "/?" Then
-			ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
+			ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
 			Me.Delay(10) 'Delay
 		Else
 
@@ -527,7 +528,7 @@ ExitSection:
 						ElseIf UCase(LookAtPart) = "-E" Then
 							ChkIgnore.CheckState = System.Windows.Forms.CheckState.Checked
 						ElseIf UCase(LookAtPart) = "-?" Then
-							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
+							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
 							Me.Delay(10) 'Delay
 							GoTo FinishingTouch
 						End If
@@ -540,7 +541,7 @@ ExitSection:
 								LenOfSearch = 4
 							End If
 							FoundAFormattedWebsite = False
-							If InStr(Strings.Left(CommandWebPageAddress, LenOfSearch), ":") = 0 Or IsNumeric(Strings.Right(CommandWebPageAddress, 1)) Then CommandWebPageAddress = "http://" & CommandWebPageAddress
+							If InStr(Strings.Left(CommandWebPageAddress, LenOfSearch), ":") = 0 Or IsNumeric(Strings.Left(CommandWebPageAddress, 1)) Then CommandWebPageAddress = "http://" & CommandWebPageAddress
 						End If
 					End If
 				End If
@@ -591,7 +592,7 @@ ExitSection:
 						ElseIf UCase(LookAtPart) = "-E" Then
 							ChkIgnore.CheckState = System.Windows.Forms.CheckState.Checked
 						ElseIf UCase(LookAtPart) = "-?" Then
-							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
+							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
 							Me.Delay(10) 'Delay
 							GoTo FinishingTouch
 						End If
@@ -676,7 +677,8 @@ ExitSection:
 											If Not IsNumeric(Mid(CurrentSearchedLine, KounterChar + 2 + HowManyLetters, 1)) And Not Mid(CurrentSearchedLine, KounterChar + 2 + HowManyLetters, 1) = ";" Then
 												Exit For
 											ElseIf HowManyLetters <> 1 And Mid(CurrentSearchedLine, KounterChar + 2 + HowManyLetters, 1) = ";" Then
-												Equals = 2 + HowManyLetters
+												Equals = 3 + HowManyLetters
+												LastFormatOriginalLine = True
 											End If
 										Next
 									End If
@@ -761,7 +763,7 @@ ExitSection:
 			' zero count ends silently. With -I, only a zero count is reported, after opening the
 			' page. Each path removes HomePage.htm and sets ExitForm.
 			If Number <> 0 And CommandWebPageAddress <> "" And Not CurrentSearchedFor = "" And CommandWebPageAddress <> "" And Not FoundAFormattedWebsite Then
-				ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), Nothing, Nothing, SW_SHOWMAXIMIZED)
+				ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), "", "", SW_SHOWMAXIMIZED)
 				' The pause gives the browser time to appear before the message box, which is
 				' forced to the foreground.
 				Me.Delay(4)
@@ -771,7 +773,7 @@ ExitSection:
 			End If
 			If Number = 0 And CommandWebPageAddress <> "" And Not CurrentSearchedFor = "" And CommandWebPageAddress <> "" Then
 				If FoundAFormattedWebsite Then
-					ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), Nothing, Nothing, SW_SHOWMAXIMIZED)
+					ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), "", "", SW_SHOWMAXIMIZED)
 					Me.Delay(4)
 					MsgBox("The search term """ & SearchTerm & """" & " was not found at " & CommandWebPageAddress, MsgBoxStyle.MsgBoxSetForeground, "Web Page Search Tool")
 				End If
@@ -837,7 +839,7 @@ FinishingTouch:
 		' input.
 		If Not System.Drawing.ColorTranslator.ToOle(TxtBoxSearchText.BackColor) = 65535 Then
 		Else
-			TxtBoxSearchText.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+			TxtBoxSearchText.BackColor = System.Drawing.SystemColors.Window
 		End If
 	End Sub
 
@@ -872,7 +874,7 @@ FinishingTouch:
 	Private Sub TxtBoxWebPage_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TxtBoxWebPage.TextChanged
 		If Not System.Drawing.ColorTranslator.ToOle(TxtBoxWebPage.BackColor) = 65535 Then
 		Else
-			TxtBoxWebPage.BackColor = System.Drawing.ColorTranslator.FromOle(-2147483643)
+			TxtBoxWebPage.BackColor = System.Drawing.SystemColors.Window
 		End If
 	End Sub
 
@@ -910,10 +912,10 @@ FinishingTouch:
 		If Not WebPageLink.Text = "" And Not WebPageLink.Text = "Could not match search term.  Try breaking down search tearm for better results." And Not _
 		WebPageLink.Text = "No website downloaded.  Please check the web page address and try again." Then
 			Dim RetVal As Integer
-			RetVal = ShellExecute(Me.Handle.ToInt32, "open", WebPageAddress, Nothing, Nothing, SW_SHOWMAXIMIZED)
+			RetVal = ShellExecute(Me.Handle.ToInt32, "open", WebPageAddress, "", "", SW_SHOWMAXIMIZED)
 			' If no program is registered for the address, it is passed to Notepad instead.
 			If RetVal = SE_ERR_NOASSOC Then
-				RetVal = ShellExecute(Me.Handle.ToInt32, "open", "notepad.exe", WebPageAddress, Nothing, SW_SHOWMAXIMIZED)
+				RetVal = ShellExecute(Me.Handle.ToInt32, "open", "notepad.exe", WebPageAddress, "", SW_SHOWMAXIMIZED)
 			End If
 			WebPageLink.Font = Support.FontChangeBold(WebPageLink.Font, False)
 			WebPageLink.Font = Support.FontChangeUnderline(WebPageLink.Font, False)
