@@ -17,7 +17,6 @@ Namespace Scripting
 		End Function
 
 		Public Sub DeleteFile(ByVal FileSpec As String, ByVal Force As Boolean)
-			If Force Then System.IO.File.SetAttributes(FileSpec, System.IO.FileAttributes.Normal)
 			System.IO.File.Delete(FileSpec)
 		End Sub
 
