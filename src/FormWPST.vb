@@ -53,15 +53,15 @@ Friend Class FormWPST
 
 		Dim LastFormatOriginalLine As Boolean
 		Dim csAllHTML As String
-		Dim Checker As Short
+		Dim Checker As Integer
 		Dim i As Object
 		Dim LenOfSearch As Integer
 		Dim IgnoreCase As Object
 		Dim MatchCase As Object
 		Dim fs As New Scripting.FileSystemObject
-		Dim LineKounter As Short
-		Dim Kounter As Short
-		Dim KounterChar As Short
+		Dim LineKounter As Integer
+		Dim Kounter As Integer
+		Dim KounterChar As Integer
 		Dim tmp As Object
 		Dim Equals2 As Object
 		Dim CurrentSearchedLine As Object
@@ -260,7 +260,7 @@ Friend Class FormWPST
 							' With tags ignored, a carried-over match is checked against the start
 							' of this line's visible text. Len(CurrentSearchedFor) - (Start + 1)
 							' is the rest of the term: for "search" with Start 2, the first 3
-							' visible characters must be "rch". The flag is cleared only on a hit.
+							' visible characters must be "rch". The flag is cleared after the check.
 							If Len(CurrentSearchedFor) > 3 And IgnoreCase = 1 And LineHasBeenFound = True And Len(tmp) > Len_Renamed Then 'Ignore Format/Check Line for Search Term
 								Equals2 = Len(CurrentSearchedFor) - (Start + 1)
 								If MatchCase = 0 Then
@@ -271,8 +271,8 @@ Friend Class FormWPST
 								If Checker > 0 Then
 									Kounter = Kounter + 1
 									Number = Number + 1
-									LineHasBeenFound = False
 								End If
+								LineHasBeenFound = False
 							End If
 						End If
 						Equals = Equals - 1
@@ -357,8 +357,10 @@ Friend Class FormWPST
 		GoTo ExitSection
 
 ' Any error after the download lands here, for example while writing or reading HomePage.htm. The
-' next search deletes the file before it starts.
+' file is closed here, and the next search deletes it before it starts.
 LaunchErrorHandler:
+		FileClose(1)
+		If Not tx Is Nothing Then tx.Close()
 		BtnSearchData = 0
 		MsgBox("The web site """ & WebPageAddress & """ is not accessable", 48, "Web Page Search Tool")
 		Me.HourGlass(False)
@@ -468,17 +470,17 @@ ExitSection:
 		Dim FileLength As Integer
 		Dim fs As New Scripting.FileSystemObject 'the connection with the file class is made
 		Dim i2 As Object
-		Dim LineKounter As Short
+		Dim LineKounter As Integer
 		Dim FoundAFormattedWebsite As Boolean
-		Dim Kounter As Short
-		Dim CurrentCheckingVar As Short
+		Dim Kounter As Integer
+		Dim CurrentCheckingVar As Integer
 		Dim NumberSmall As Integer
 		Dim JustLeftOfSpaceEntered As Boolean
-		Dim KounterChar As Short
+		Dim KounterChar As Integer
 		Dim Tempo As Object 'to hold letters of the current line to be searched for
 		Dim HowManyLetters As Object
 		Dim Equals2 As Object
-		Dim Checker As Short
+		Dim Checker As Integer
 		Dim CurrentSearchedLine As Object 'the line that is currently being searched
 		Dim LenOfSearch As Integer
 		Dim LineHasBeenFound As Object
@@ -509,7 +511,8 @@ ExitSection:
 			Parts = Split(CommandLine, " ")
 			CurrentSearchedFor = ""
 			AtSecondQuoteMark = False
-			' Tokens are split on spaces, and Chr(145), Chr(146) and double quotes are removed.
+			' Tokens are split on spaces, and Chr(145) and Chr(146) are removed. Double quotes are
+			' removed until the address is known; after it, a term in double quotes may hold spaces.
 			' The first token is a flag (-I, -M, -E, -?) or the address. Each later token is a
 			' flag or the search term, which is the first plain token after an address. If no
 			' address is known yet, a token longer than 2 characters that contains a '.' becomes
@@ -517,7 +520,7 @@ ExitSection:
 			For i2 = 0 To UBound(Parts)
 				LookAtPart = Replace(Parts(i2), Chr(145), "")
 				LookAtPart = Replace(LookAtPart, Chr(146), "")
-				LookAtPart = Replace(LookAtPart, Chr(34), "")
+				If CommandWebPageAddress = "" Then LookAtPart = Replace(LookAtPart, Chr(34), "")
 				Checker = i2
 				If i2 = 0 Then
 					If Strings.Left(LookAtPart, 1) = "-" Then
@@ -583,6 +586,7 @@ ExitSection:
 							End If
 						ElseIf Not LookAtPart = "-" And Len(LookAtPart) > 2 And Not InStr(LookAtPart, ".") = 0 Then
 							CommandWebPageAddress = LookAtPart
+							If InStr(Strings.Left(CommandWebPageAddress, 5), ":") = 0 Or IsNumeric(Strings.Left(CommandWebPageAddress, 1)) Then CommandWebPageAddress = "http://" & CommandWebPageAddress
 						End If
 					ElseIf Strings.Left(LookAtPart, 1) = "-" Then
 						If UCase(LookAtPart) = "-I" Then
@@ -621,7 +625,10 @@ ExitSection:
 			If Not fs.FileExists(fisWrite) Then GoTo FinishingTouch
 			tx = fs.OpenTextFile(fisWrite, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
 			LineKounter = 0
-			If CurrentSearchedFor = "" Then Exit Sub
+			If CurrentSearchedFor = "" Then
+				tx.Close()
+				GoTo DeleteTempFile
+			End If
 			SearchTerm = CurrentSearchedFor
 			Kounter = 0
 			Number = 0
@@ -711,8 +718,8 @@ ExitSection:
 									If CurrentCheckingVar > 0 Then
 										Kounter = Kounter + 1
 										Number = Number + 1
-										LineHasBeenFound = False
 									End If
+									LineHasBeenFound = False
 								End If
 							End If
 							Equals = Equals - 1
@@ -790,6 +797,8 @@ LaunchError:
 			If CommandWebPageAddress = "" Then
 			Else
 				MsgBox("The web site " & Chr(34) + CommandWebPageAddress + Chr(34) + " is not accessable", MsgBoxStyle.Exclamation, "Web Page Search Tool")
+				FileClose(1)
+				If Not tx Is Nothing Then tx.Close()
 				RemoveTempWebPage()
 				GoTo FinishingTouch
 			End If

@@ -8,6 +8,8 @@ Friend Module Drive
 	Friend ReadOnly TempPage As String = Folder & "\HomePage.htm"
 	Private Server As System.Net.HttpListener
 	Private ReadOnly Pages As New Collections.Concurrent.ConcurrentDictionary(Of String, String)
+	' How many pages have been served.
+	Friend Served As Integer
 
 	''' <summary>
 	''' Serves Text at /Name on 127.0.0.1 and returns its address without a scheme.
@@ -33,6 +35,7 @@ Friend Module Drive
 			Dim Body As Byte() = Text.Encoding.UTF8.GetBytes(Pages(Context.Request.Url.AbsolutePath.Substring(1)))
 			Context.Response.OutputStream.Write(Body, 0, Body.Length)
 			Context.Response.Close()
+			Threading.Interlocked.Increment(Served)
 		Loop
 	End Sub
 

@@ -10,6 +10,16 @@ Public Class FormWPSTTests
 	End Sub
 
 	<Fact>
+	Public Sub LongPagesAreCounted()
+		' A line of 33000 characters, then 33000 more lines: more than a Short can count.
+		Dim Address As String = FilePage(Replace(Space(8250), " ", "fox ") & vbLf & Replace(Space(33000), " ", "fox" & vbLf))
+		Dim Form As FormWPST = Nothing
+		Assert.Equal("", Message(Sub() Form = Search(Address, "fox")))
+		Assert.Equal("The search term ""fox"" was found 41250 time(s) at " & Address, Form.WebPageLink.Text)
+		Form.Dispose()
+	End Sub
+
+	<Fact>
 	Public Sub EnterInATextBoxSearches()
 		Using Form As New FormWPST
 			Form.TxtBoxWebPage.Text = FilePage("fox")
