@@ -387,8 +387,6 @@ ExitSection:
 	End Sub
 
 	Private Sub ChkIgnore_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChkIgnore.KeyDown
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		' The state before the key is kept so KeyUp can tell whether the key changed it.
 		PreviousData = ChkIgnore.CheckState
 	End Sub
@@ -408,8 +406,6 @@ ExitSection:
 	End Sub
 
 	Private Sub ChkIgnore_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChkIgnore.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		Dim CheckBoxData As String
 		CheckBoxData = ChkIgnore.CheckState
 		' The value is recorded only if the check state changed during this key press and the
@@ -424,8 +420,6 @@ ExitSection:
 	End Sub
 
 	Private Sub ChkMatchCase_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChkMatchCase.KeyDown
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		PreviousData = ChkMatchCase.CheckState
 	End Sub
 
@@ -442,8 +436,6 @@ ExitSection:
 	End Sub
 
 	Private Sub ChkMatchCase_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ChkMatchCase.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		Dim CheckBoxData As String
 		CheckBoxData = ChkMatchCase.CheckState
 		If Not PreviousData = TxtBoxWebPage.Text And Not PreviousData = TxtBoxSearchText.Text And Not CheckBoxData = PreviousData Then
@@ -831,10 +823,6 @@ FinishingTouch:
 	''' Moving over the form clears the link's hover styling.
 	''' </summary>
 	Private Sub FormWPST_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-		Dim X As Single = Support.PixelsToTwipsX(eventArgs.X)
-		Dim Y As Single = Support.PixelsToTwipsY(eventArgs.Y)
 		If Not WebPageLink.Text = "" Then
 			WebPageLink.Font = Support.FontChangeBold(WebPageLink.Font, False)
 			WebPageLink.Font = Support.FontChangeUnderline(WebPageLink.Font, False)
@@ -853,8 +841,6 @@ FinishingTouch:
 	End Sub
 
 	Private Sub TxtBoxSearchText_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtBoxSearchText.KeyDown
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		PreviousData = TxtBoxSearchText.Text
 	End Sub
 
@@ -871,8 +857,6 @@ FinishingTouch:
 	End Sub
 
 	Private Sub TxtBoxSearchText_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtBoxSearchText.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		Dim CheckBoxData As String
 		CheckBoxData = ChkMatchCase.CheckState
 		If Not PreviousData = TxtBoxWebPage.Text And Not PreviousData = TxtBoxSearchText.Text And Not CheckBoxData = PreviousData Then
@@ -888,8 +872,6 @@ FinishingTouch:
 	End Sub
 
 	Private Sub TxtBoxWebPage_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtBoxWebPage.KeyDown
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		PreviousData = TxtBoxWebPage.Text
 	End Sub
 
@@ -906,8 +888,6 @@ FinishingTouch:
 	End Sub
 
 	Private Sub TxtBoxWebPage_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TxtBoxWebPage.KeyUp
-		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		Dim CheckBoxData As String
 		CheckBoxData = ChkMatchCase.CheckState
 		If Not PreviousData = TxtBoxWebPage.Text And Not PreviousData = TxtBoxSearchText.Text And Not CheckBoxData = PreviousData Then
@@ -935,10 +915,6 @@ FinishingTouch:
 	End Sub
 
 	Private Sub WebPageLink_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles WebPageLink.MouseMove
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-		Dim X As Single = Support.PixelsToTwipsX(eventArgs.X)
-		Dim Y As Single = Support.PixelsToTwipsY(eventArgs.Y)
 		' Right after a click, hover styling is skipped for 0.7 seconds, so the link stays as
 		' plain black text.
 		If WebPageLinkClicked = False Then

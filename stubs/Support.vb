@@ -20,19 +20,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 			End If
 		End Function
 
-		' A twip is 1/1440 of an inch; the display's resolution gives the pixels in an inch.
-		Public Function PixelsToTwipsX(ByVal X As Double) As Double
-			Using Screen As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(System.IntPtr.Zero)
-				PixelsToTwipsX = X * 1440 / Screen.DpiX
-			End Using
-		End Function
-
-		Public Function PixelsToTwipsY(ByVal Y As Double) As Double
-			Using Screen As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(System.IntPtr.Zero)
-				PixelsToTwipsY = Y * 1440 / Screen.DpiY
-			End Using
-		End Function
-
 	End Module
 
 End Namespace
