@@ -95,7 +95,7 @@ Friend Class FormWPST
 			' The highlight colour set here is what the TextChanged handlers test for. Editing the
 			' box restores the normal background.
 			TxtBoxWebPage.BackColor = System.Drawing.ColorTranslator.FromOle(65535)
-			MsgBox("Please enter a Web Page Address", 48, "Web Page Search Tool")
+			MsgBox("Please enter a Web Page Address", MsgBoxStyle.Exclamation, "Web Page Search Tool")
 			TxtBoxWebPage.Focus()
 			BtnSearchData = 0
 			Me.HourGlass(False)
@@ -119,7 +119,7 @@ Friend Class FormWPST
 			webel.Dispose()
 			If Err.Number = 5 Then
 				TxtBoxWebPage.BackColor = System.Drawing.ColorTranslator.FromOle(65535)
-				MsgBox("No web page downloaded.  Please check the URL and try again.", 48, "Web Page Search Tool - Download error")
+				MsgBox("No web page downloaded.  Please check the URL and try again.", MsgBoxStyle.Exclamation, "Web Page Search Tool - Download error")
 				TxtBoxWebPage.Focus()
 				BtnSearchData = 0
 				Me.HourGlass(False)
@@ -129,7 +129,7 @@ Friend Class FormWPST
 		End If
 		If TempString1 = "" Then
 			TxtBoxSearchText.BackColor = System.Drawing.ColorTranslator.FromOle(65535)
-			MsgBox("Please enter a Search Term", 48, "Web Page Search Tool")
+			MsgBox("Please enter a Search Term", MsgBoxStyle.Exclamation, "Web Page Search Tool")
 			TxtBoxSearchText.Focus()
 			BtnSearchData = 0
 			Me.HourGlass(False)
@@ -140,7 +140,7 @@ Friend Class FormWPST
 		' vbNullString is Nothing, and both Nothing and "" compare equal to it here.
 		If csAllHTML = vbNullString Then
 			TxtBoxWebPage.BackColor = System.Drawing.ColorTranslator.FromOle(65535)
-			MsgBox("No text was found to search through.  Please try a different URL for the Web Page Address", 48, "Web Page Search Tool")
+			MsgBox("No text was found to search through.  Please try a different URL for the Web Page Address", MsgBoxStyle.Exclamation, "Web Page Search Tool")
 			TxtBoxWebPage.Focus()
 			BtnSearchData = 0
 			Me.HourGlass(False)
@@ -200,7 +200,7 @@ Friend Class FormWPST
 				End If
 				KounterChar = 0
 				tmp = ""
-				' KeyCounterChar starts at 0 and is moved to 1, so an empty line runs the body
+				' KounterChar starts at 0 and is moved to 1, so an empty line runs the body
 				' once with Mid returning "" and then exits.
 				Do While KounterChar <> Len(CurrentSearchedLine) + 1 'For each letter in the current line of html text
 					If KounterChar > Len(CurrentSearchedLine) Then Exit Do
@@ -362,7 +362,7 @@ LaunchErrorHandler:
 		FileClose(1)
 		If Not tx Is Nothing Then tx.Close()
 		BtnSearchData = 0
-		MsgBox("The web site """ & WebPageAddress & """ is not accessable", 48, "Web Page Search Tool")
+		MsgBox("The web site """ & WebPageAddress & """ is not accessable", MsgBoxStyle.Exclamation, "Web Page Search Tool")
 		Me.HourGlass(False)
 		Exit Sub
 ExitSection:
@@ -807,10 +807,10 @@ FinishingTouch:
 	Public Sub Delay(ByRef pdblSeconds As Double)
 		Dim dtEndTime As Date
 
-		' 1.1574074074074073E-05 is 1/86400, one second as a fraction of an OA date day, so
+		' An OA date counts in days of 86400 seconds, so
 		' Delay(4) waits about 4 seconds. The wait spins on DoEvents, so clicks and key presses
 		' are handled during it.
-		dtEndTime = DateTime.FromOADate(Now.ToOADate + 1.1574074074074073E-05 * pdblSeconds)
+		dtEndTime = DateTime.FromOADate(Now.ToOADate + pdblSeconds / 86400)
 		Do While Now <= dtEndTime
 			System.Windows.Forms.Application.DoEvents()
 		Loop
