@@ -70,7 +70,6 @@ Friend Class FormWPST
 		Dim TempString1 As Object
 		Dim Equals As Object
 		Dim CurrentSearchedFor As String
-		Dim fis As String
 		Dim FilePath As Object
 		Dim tx As Scripting.TextStream
 		Dim Number As Object
@@ -153,10 +152,9 @@ Friend Class FormWPST
 		FileOpen(1, FilePath, OpenMode.Binary, OpenAccess.Write)
 		FilePut(1, csAllHTML)
 		FileClose(1)
-		fis = FilePath
-		If Not fs.FileExists(fis) Then Exit Sub
+		If Not fs.FileExists(FilePath) Then Exit Sub
 		' TristateFalse opens the file as ASCII text.
-		tx = fs.OpenTextFile(fis, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
+		tx = fs.OpenTextFile(FilePath, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
 		LineKounter = 0
 		Kounter = 0
 		Number = 0
@@ -482,13 +480,12 @@ ExitSection:
 		Dim CurrentSearchedFor As String
 		Dim Equals As Object
 		Dim SearchTerm As String
-		Dim fisWrite As String
 		Dim LookAtPart As String
-		Dim TempDir As Object 'to check the directory for the downloaded file
+		Dim FilePath As Object 'the path of the downloaded file
 		Dim tx As Scripting.TextStream
 		Dim webel As System.Net.WebClient
 		Dim CommandWebPageAddress As Object = ""
-		TempDir = ""
+		FilePath = ""
 		SearchTerm = ""
 		LineHasBeenFound = False
 		Start = 0
@@ -608,14 +605,13 @@ ExitSection:
 			If CommandWebPageAddress = "" Then Exit Sub
 			If CommandWebPageAddress <> "" Then
 				On Error GoTo LaunchError
-				TempDir = My.Application.Info.DirectoryPath & "\HomePage.htm" 'Put the directory and file name in a variable
-				FileOpen(1, TempDir, OpenMode.Binary, OpenAccess.Write) 'Open the file as a binary file for writing only
+				FilePath = My.Application.Info.DirectoryPath & "\HomePage.htm" 'Put the directory and file name in a variable
+				FileOpen(1, FilePath, OpenMode.Binary, OpenAccess.Write) 'Open the file as a binary file for writing only
 				FilePut(1, csAllHTML) 'Put the downloaded page in file 1
 				FileClose(1)
 			End If
-			fisWrite = TempDir
-			If Not fs.FileExists(fisWrite) Then GoTo FinishingTouch
-			tx = fs.OpenTextFile(fisWrite, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
+			If Not fs.FileExists(FilePath) Then GoTo FinishingTouch
+			tx = fs.OpenTextFile(FilePath, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
 			LineKounter = 0
 			If CurrentSearchedFor = "" Then
 				tx.Close()
