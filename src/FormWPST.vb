@@ -56,7 +56,7 @@ Friend Class FormWPST
 		Dim Checker As Integer
 		Dim i As Object
 		Dim LenOfSearch As Integer
-		Dim IgnoreCase As Object
+		Dim IgnoreFormat As Object
 		Dim MatchCase As Object
 		Dim fs As New Scripting.FileSystemObject
 		Dim LineKounter As Integer
@@ -74,7 +74,7 @@ Friend Class FormWPST
 		Dim tx As Scripting.TextStream
 		Dim Number As Object
 		Dim webel As System.Net.WebClient
-		Dim Len_Renamed As Integer
+		Dim MissingLessOne As Integer
 
 		' This is a re-entry guard. The loops below call DoEvents, so a second click or Enter
 		' press could otherwise start another search while one is running.
@@ -84,7 +84,7 @@ Friend Class FormWPST
 		BtnSearchData = 1
 		Me.HourGlass(True)
 		MatchCase = ChkMatchCase.CheckState
-		IgnoreCase = ChkIgnore.CheckState
+		IgnoreFormat = ChkIgnore.CheckState
 		' A copy left by an earlier run is removed first, so it is never read as this page.
 		If fs.FileExists(My.Application.Info.DirectoryPath & "\HomePage.htm") Then fs.DeleteFile(My.Application.Info.DirectoryPath & "\HomePage.htm", False)
 		WebPageLink.Visible = False
@@ -172,7 +172,7 @@ Friend Class FormWPST
 				If LineHasBeenFound = True Then
 					Equals2 = Len(CurrentSearchedFor) - 2
 					' Terms of 3 characters or fewer are never matched across lines.
-					If MatchCase = 1 And Len(CurrentSearchedFor) > 3 And IgnoreCase = 0 Then 'Match Case; end of the search term may start this line
+					If MatchCase = 1 And Len(CurrentSearchedFor) > 3 And IgnoreFormat = 0 Then 'Match Case; end of the search term may start this line
 						Do While Equals2 <> 1 And LineHasBeenFound <> False
 							Checker = InStr(Strings.Left(CurrentSearchedLine, Equals2), Strings.Right(CurrentSearchedFor, Equals2))
 							Equals2 = Equals2 - 1
@@ -183,7 +183,7 @@ Friend Class FormWPST
 							End If
 						Loop
 						LineHasBeenFound = False
-					ElseIf Len(CurrentSearchedFor) > 3 And IgnoreCase = 0 Then 'Don't Match Case
+					ElseIf Len(CurrentSearchedFor) > 3 And IgnoreFormat = 0 Then 'Don't Match Case
 						Do While Equals2 <> 1 And LineHasBeenFound <> False
 							Checker = InStr(UCase(Strings.Left(CurrentSearchedLine, Equals2)), UCase(Strings.Right(CurrentSearchedFor, Equals2)))
 							Equals2 = Equals2 - 1
@@ -203,7 +203,7 @@ Friend Class FormWPST
 				Do While KounterChar <> Len(CurrentSearchedLine) + 1 'For each letter in the current line of html text
 					If KounterChar > Len(CurrentSearchedLine) Then Exit Do
 					If KounterChar = 0 Then KounterChar = 1
-					If IgnoreCase = 1 Then
+					If IgnoreFormat = 1 Then
 						If Mid(CurrentSearchedLine, KounterChar, 1) = "<" Then
 							LastFormatOriginalLine = True
 							Equals = -1
@@ -254,12 +254,12 @@ Friend Class FormWPST
 							tmp = tmp & Mid(CurrentSearchedLine, KounterChar, 1)
 							' This is one less than the length still missing from a split match,
 							' so the test below waits until tmp holds enough visible characters.
-							Len_Renamed = Len(CurrentSearchedFor) - (Start + 2)
+							MissingLessOne = Len(CurrentSearchedFor) - (Start + 2)
 							' With tags ignored, a carried-over match is checked against the start
 							' of this line's visible text. Len(CurrentSearchedFor) - (Start + 1)
 							' is the rest of the term: for "search" with Start 2, the first 3
 							' visible characters must be "rch". The flag is cleared after the check.
-							If Len(CurrentSearchedFor) > 3 And IgnoreCase = 1 And LineHasBeenFound = True And Len(tmp) > Len_Renamed Then 'Ignore Format/Check Line for Search Term
+							If Len(CurrentSearchedFor) > 3 And IgnoreFormat = 1 And LineHasBeenFound = True And Len(tmp) > MissingLessOne Then 'Ignore Format/Check Line for Search Term
 								Equals2 = Len(CurrentSearchedFor) - (Start + 1)
 								If MatchCase = 0 Then
 									Checker = InStr(UCase(Strings.Left(tmp, Equals2)), UCase(Strings.Right(CurrentSearchedFor, Equals2)))
@@ -455,7 +455,7 @@ ExitSection:
 	Private Sub FormWPST_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim LastFormatOriginalLine As Boolean
 		Dim csAllHTML As String
-		Dim IgnoreCase As Object
+		Dim IgnoreFormat As Object
 		Dim MatchCase As Object
 		Dim FileLength As Integer
 		Dim fs As New Scripting.FileSystemObject 'the connection with the file class is made
@@ -464,7 +464,7 @@ ExitSection:
 		Dim FoundAFormattedWebsite As Boolean
 		Dim Kounter As Integer
 		Dim CurrentCheckingVar As Integer
-		Dim NumberSmall As Integer
+		Dim MissingLessOne As Integer
 		Dim JustLeftOfSpaceEntered As Boolean
 		Dim KounterChar As Integer
 		Dim Tempo As Object 'to hold letters of the current line to be searched for
@@ -593,7 +593,7 @@ ExitSection:
 				End If
 			Next i2
 			MatchCase = ChkMatchCase.CheckState
-			IgnoreCase = ChkIgnore.CheckState
+			IgnoreFormat = ChkIgnore.CheckState
 			If fs.FileExists(My.Application.Info.DirectoryPath & "\HomePage.htm") Then fs.DeleteFile(My.Application.Info.DirectoryPath & "\HomePage.htm", False)
 			' With no address on the command line, DownloadString("") fails. LaunchError then
 			' leaves through DeleteTempFile without setting ExitForm, so the form stays open for
@@ -628,7 +628,7 @@ ExitSection:
 					Equals = 0
 					If LineHasBeenFound = True Then
 						Equals2 = Len(SearchTerm) - 2
-						If MatchCase = 1 And Len(SearchTerm) > 3 And IgnoreCase = 0 Then
+						If MatchCase = 1 And Len(SearchTerm) > 3 And IgnoreFormat = 0 Then
 							Do While Equals2 <> 1 And LineHasBeenFound <> False
 								CurrentCheckingVar = InStr(Strings.Left(CurrentSearchedLine, Equals2), Strings.Right(SearchTerm, Equals2))
 								Equals2 = Equals2 - 1
@@ -639,7 +639,7 @@ ExitSection:
 								End If
 							Loop
 							LineHasBeenFound = False
-						ElseIf Len(SearchTerm) > 3 And IgnoreCase = 0 Then
+						ElseIf Len(SearchTerm) > 3 And IgnoreFormat = 0 Then
 							Do While Equals2 <> 1 And LineHasBeenFound <> False
 								CurrentCheckingVar = InStr(UCase(Strings.Left(CurrentSearchedLine, Equals2)), UCase(Strings.Right(SearchTerm, Equals2)))
 								Equals2 = Equals2 - 1
@@ -657,7 +657,7 @@ ExitSection:
 					Do While KounterChar <> Len(CurrentSearchedLine) + 1
 						If KounterChar > Len(CurrentSearchedLine) Then Exit Do
 						If KounterChar = 0 Then KounterChar = 1
-						If IgnoreCase = 1 Then
+						If IgnoreFormat = 1 Then
 							If Mid(CurrentSearchedLine, KounterChar, 1) = "<" Then
 								LastFormatOriginalLine = True
 								Equals = -1
@@ -695,8 +695,8 @@ ExitSection:
 							End If
 							If Not LastFormatOriginalLine And Not Mid(CurrentSearchedLine, KounterChar, 1) = "<" And Not Mid(CurrentSearchedLine, KounterChar, 1) = ">" Then
 								Tempo = Tempo & Mid(CurrentSearchedLine, KounterChar, 1)
-								NumberSmall = Len(SearchTerm) - (Start + 2)
-								If Len(SearchTerm) > 3 And IgnoreCase = 1 And LineHasBeenFound = True And Len(Tempo) > NumberSmall Then 'Check to see if the term continues from the last line
+								MissingLessOne = Len(SearchTerm) - (Start + 2)
+								If Len(SearchTerm) > 3 And IgnoreFormat = 1 And LineHasBeenFound = True And Len(Tempo) > MissingLessOne Then 'Check to see if the term continues from the last line
 									Equals2 = Len(SearchTerm) - (Start + 1)
 									If MatchCase = 0 Then
 										CurrentCheckingVar = InStr(UCase(Strings.Left(Tempo, Equals2)), UCase(Strings.Right(SearchTerm, Equals2)))
