@@ -59,8 +59,6 @@ Friend Class FormWPST
 		Dim IgnoreFormat As Object
 		Dim MatchCase As Object
 		Dim fs As New Scripting.FileSystemObject
-		Dim LineKounter As Integer
-		Dim Kounter As Integer
 		Dim KounterChar As Integer
 		Dim tmp As Object
 		Dim Equals2 As Object
@@ -155,13 +153,10 @@ Friend Class FormWPST
 		If Not fs.FileExists(FilePath) Then Exit Sub
 		' TristateFalse opens the file as ASCII text.
 		tx = fs.OpenTextFile(FilePath, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
-		LineKounter = 0
-		Kounter = 0
 		Number = 0
 		If Not CurrentSearchedFor = "" Then
 			While Not tx.AtEndOfStream
 				tmp = ""
-				LineKounter = LineKounter + 1
 				CurrentSearchedLine = tx.ReadLine
 				Equals = 0
 				' A partial match from the end of the previous line is completed here when tags
@@ -177,7 +172,6 @@ Friend Class FormWPST
 							Checker = InStr(Strings.Left(CurrentSearchedLine, Equals2), Strings.Right(CurrentSearchedFor, Equals2))
 							Equals2 = Equals2 - 1
 							If Checker > 0 Then 'Match was found
-								Kounter = Kounter + 1
 								Number = Number + 1
 								LineHasBeenFound = False
 							End If
@@ -188,7 +182,6 @@ Friend Class FormWPST
 							Checker = InStr(UCase(Strings.Left(CurrentSearchedLine, Equals2)), UCase(Strings.Right(CurrentSearchedFor, Equals2)))
 							Equals2 = Equals2 - 1
 							If Checker > 0 Then 'If match was found
-								Kounter = Kounter + 1
 								Number = Number + 1
 								LineHasBeenFound = False
 							End If
@@ -267,7 +260,6 @@ Friend Class FormWPST
 									Checker = InStr(Strings.Left(tmp, Equals2), Strings.Right(CurrentSearchedFor, Equals2))
 								End If
 								If Checker > 0 Then
-									Kounter = Kounter + 1
 									Number = Number + 1
 								End If
 								LineHasBeenFound = False
@@ -287,7 +279,6 @@ Friend Class FormWPST
 					End If
 					If Checker > 0 Then
 						Number = Number + 1
-						Kounter = Kounter + 1
 						tmp = ""
 					End If
 					KounterChar = KounterChar + 1
@@ -460,9 +451,7 @@ ExitSection:
 		Dim FileLength As Integer
 		Dim fs As New Scripting.FileSystemObject 'the connection with the file class is made
 		Dim i2 As Object
-		Dim LineKounter As Integer
 		Dim FoundAFormattedWebsite As Boolean
-		Dim Kounter As Integer
 		Dim CurrentCheckingVar As Integer
 		Dim MissingLessOne As Integer
 		Dim JustLeftOfSpaceEntered As Boolean
@@ -470,7 +459,6 @@ ExitSection:
 		Dim Tempo As Object 'to hold letters of the current line to be searched for
 		Dim HowManyLetters As Object
 		Dim Equals2 As Object
-		Dim Checker As Integer
 		Dim CurrentSearchedLine As Object 'the line that is currently being searched
 		Dim LenOfSearch As Integer
 		Dim LineHasBeenFound As Object
@@ -510,7 +498,6 @@ ExitSection:
 				LookAtPart = Replace(Parts(i2), Chr(145), "")
 				LookAtPart = Replace(LookAtPart, Chr(146), "")
 				If CommandWebPageAddress = "" Then LookAtPart = Replace(LookAtPart, Chr(34), "")
-				Checker = i2
 				If i2 = 0 Then
 					If Strings.Left(LookAtPart, 1) = "-" Then
 						If UCase(LookAtPart) = "-I" Then
@@ -612,18 +599,15 @@ ExitSection:
 			End If
 			If Not fs.FileExists(FilePath) Then GoTo FinishingTouch
 			tx = fs.OpenTextFile(FilePath, Scripting.IOMode.ForReading, False, Scripting.Tristate.TristateFalse)
-			LineKounter = 0
 			If CurrentSearchedFor = "" Then
 				tx.Close()
 				GoTo DeleteTempFile
 			End If
 			SearchTerm = CurrentSearchedFor
-			Kounter = 0
 			Number = 0
 			If Not SearchTerm = "" Then
 				While Not tx.AtEndOfStream 'While not at the end of the stream do the following
 					Tempo = ""
-					LineKounter = LineKounter + 1
 					CurrentSearchedLine = tx.ReadLine
 					Equals = 0
 					If LineHasBeenFound = True Then
@@ -633,7 +617,6 @@ ExitSection:
 								CurrentCheckingVar = InStr(Strings.Left(CurrentSearchedLine, Equals2), Strings.Right(SearchTerm, Equals2))
 								Equals2 = Equals2 - 1
 								If CurrentCheckingVar > 0 Then
-									Kounter = Kounter + 1
 									Number = Number + 1
 									LineHasBeenFound = False
 								End If
@@ -644,7 +627,6 @@ ExitSection:
 								CurrentCheckingVar = InStr(UCase(Strings.Left(CurrentSearchedLine, Equals2)), UCase(Strings.Right(SearchTerm, Equals2)))
 								Equals2 = Equals2 - 1
 								If CurrentCheckingVar > 0 Then
-									Kounter = Kounter + 1
 									Number = Number + 1
 									LineHasBeenFound = False
 								End If
@@ -704,7 +686,6 @@ ExitSection:
 										CurrentCheckingVar = InStr(Strings.Left(Tempo, Equals2), Strings.Right(SearchTerm, Equals2))
 									End If
 									If CurrentCheckingVar > 0 Then
-										Kounter = Kounter + 1
 										Number = Number + 1
 									End If
 									LineHasBeenFound = False
@@ -721,7 +702,6 @@ ExitSection:
 						End If
 						If CurrentCheckingVar > 0 Then
 							Number = Number + 1 'Add one to the number of times found
-							Kounter = Kounter + 1
 							Tempo = ""
 						End If
 						KounterChar = KounterChar + 1 'Makes sure the loop wont be infinate
