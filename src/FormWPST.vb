@@ -10,7 +10,9 @@ Friend Class FormWPST
 	Inherits System.Windows.Forms.Form
 	Private Declare Function LoadCursor Lib "user32" Alias "LoadCursorA" (ByVal hInstance As Integer, ByVal lpCursorName As Integer) As Integer
 	Private Declare Function SetCursor Lib "user32" Alias "SetCursor" (ByVal hCursor As Integer) As Integer
-	Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpszOp As String, ByVal lpszFile As String, ByVal lpszParams As String, ByVal lpszDir As String, ByVal FsShowCmd As Integer) As Integer
+	' The strings go as plain ANSI pointers, which Nothing may be. Without MarshalAs, Mono copies a
+	' Declare's String back after the call and fails on Nothing.
+	Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszOp As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszFile As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszParams As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpszDir As String, ByVal FsShowCmd As Integer) As Integer
 	Private Declare Function GetDesktopWindow Lib "user32" () As Integer
 
 	Const IDC_HAND As Short = 32649
@@ -480,7 +482,7 @@ ExitSection:
 		Dim Number As Object 'Number of times found
 		Dim Parts() As String
 		If Command() = "/?" Then
-			ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
+			ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
 			Me.Delay(10) 'Delay
 		Else
 
@@ -507,7 +509,7 @@ ExitSection:
 						ElseIf UCase(LookAtPart) = "-E" Then
 							ChkIgnore.CheckState = System.Windows.Forms.CheckState.Checked
 						ElseIf UCase(LookAtPart) = "-?" Then
-							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
+							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
 							Me.Delay(10) 'Delay
 							GoTo FinishingTouch
 						End If
@@ -572,7 +574,7 @@ ExitSection:
 						ElseIf UCase(LookAtPart) = "-E" Then
 							ChkIgnore.CheckState = System.Windows.Forms.CheckState.Checked
 						ElseIf UCase(LookAtPart) = "-?" Then
-							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", "", "", SW_SHOWMAXIMIZED)
+							ShellExecute(Me.Handle.ToInt32, "open", "http://www.freewebs.com/lanvevel/webpagesearchtool.htm", Nothing, Nothing, SW_SHOWMAXIMIZED)
 							Me.Delay(10) 'Delay
 							GoTo FinishingTouch
 						End If
@@ -738,7 +740,7 @@ ExitSection:
 			' zero count ends silently. With -I, only a zero count is reported, after opening the
 			' page. Each path removes HomePage.htm and sets ExitForm.
 			If Number <> 0 And CommandWebPageAddress <> "" And Not CurrentSearchedFor = "" And CommandWebPageAddress <> "" And Not FoundAFormattedWebsite Then
-				ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), "", "", SW_SHOWMAXIMIZED)
+				ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), Nothing, Nothing, SW_SHOWMAXIMIZED)
 				' The pause gives the browser time to appear before the message box, which is
 				' forced to the foreground.
 				Me.Delay(4)
@@ -748,7 +750,7 @@ ExitSection:
 			End If
 			If Number = 0 And CommandWebPageAddress <> "" And Not CurrentSearchedFor = "" And CommandWebPageAddress <> "" Then
 				If FoundAFormattedWebsite Then
-					ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), "", "", SW_SHOWMAXIMIZED)
+					ShellExecute(Me.Handle.ToInt32, "open", CStr(CommandWebPageAddress), Nothing, Nothing, SW_SHOWMAXIMIZED)
 					Me.Delay(4)
 					MsgBox("The search term """ & SearchTerm & """" & " was not found at " & CommandWebPageAddress, MsgBoxStyle.MsgBoxSetForeground, "Web Page Search Tool")
 				End If
@@ -877,10 +879,10 @@ FinishingTouch:
 		If Not WebPageLink.Text = "" And Not WebPageLink.Text = "Could not match search term.  Try breaking down search tearm for better results." And Not _
 		WebPageLink.Text = "No website downloaded.  Please check the web page address and try again." Then
 			Dim RetVal As Integer
-			RetVal = ShellExecute(Me.Handle.ToInt32, "open", WebPageAddress, "", "", SW_SHOWMAXIMIZED)
+			RetVal = ShellExecute(Me.Handle.ToInt32, "open", WebPageAddress, Nothing, Nothing, SW_SHOWMAXIMIZED)
 			' If no program is registered for the address, it is passed to Notepad instead.
 			If RetVal = SE_ERR_NOASSOC Then
-				RetVal = ShellExecute(Me.Handle.ToInt32, "open", "notepad.exe", WebPageAddress, "", SW_SHOWMAXIMIZED)
+				RetVal = ShellExecute(Me.Handle.ToInt32, "open", "notepad.exe", WebPageAddress, Nothing, SW_SHOWMAXIMIZED)
 			End If
 			WebPageLink.Font = Support.FontChangeBold(WebPageLink.Font, False)
 			WebPageLink.Font = Support.FontChangeUnderline(WebPageLink.Font, False)
